@@ -54,7 +54,7 @@ Module Module1
 
 #End Region
 
-    Public ObjMyClsAccessINI As New LORVARA.MyClsAccessINI
+    Public ObjMyClsAccessINI As New PCL.MyClsAccessINI
     Public objOptionsParameter As New OptionsParameter
 
 #Region "GetFileDirInfo"

@@ -160,7 +160,7 @@ Public Class frmMain
                 objOptionsParameter.MovePath = MyClsAccessINI.INIRead(Application.StartupPath & "\Config.ini", "JunkDeleteType", "MovePath")
                 ' For this delete type, an empty MovePath falls back to BKJunkCleaner under the
                 ' startup folder, and the folder is created before DelJunkFile runs.
-                If objOptionsParameter.DeleteType = "移至文件夹" Then
+                If objOptionsParameter.DeleteType = "MoveToFolder" Then
                     If objOptionsParameter.MovePath = "" Then
                         objOptionsParameter.MovePath = Application.StartupPath & "\BKJunkCleaner"
                     End If
