@@ -42,7 +42,7 @@ Module ScanDirAndFile
         ''' </summary>
         Public Sub StartScanFileorFolder(ByVal ScanedDirName As String)
             If objOptionsParameter.Filter.Count = 0 AndAlso Not objOptionsParameter.ScanInvalidProgramsGroups AndAlso Not objOptionsParameter.ScanInvalidShortcut AndAlso Not objOptionsParameter.ScanNullDir AndAlso Not objOptionsParameter.ScanProgramFiles AndAlso Not objOptionsParameter.ScanTempDir AndAlso Not objOptionsParameter.ScanUnlessDir AndAlso Not objOptionsParameter.ScanZeroByte Then
-                MessageBox.Show("Please choose a scan option at least!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                JunkListView.Invoke(New MethodInvoker(Sub() MessageBox.Show("Please choose a scan option at least!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)))
                 Exit Sub
             End If
             If objOptionsParameter.Filter.Count > 0 OrElse objOptionsParameter.ScanInvalidShortcut OrElse objOptionsParameter.ScanNullDir OrElse objOptionsParameter.ScanUnlessDir OrElse objOptionsParameter.ScanZeroByte Then
@@ -77,7 +77,7 @@ Module ScanDirAndFile
                 If IsFile Then
                     Dim objIcon As Icon = PCL.MyClsIcon.GetDefaultIcon(FileOrDirectoryName, PCL.MyClsIcon.IconSize.Small, "")
                     If Not objIcon Is Nothing Then
-                        JunkImageList.Images.Add(objIcon)
+                        JunkListView.Invoke(New MethodInvoker(Sub() JunkImageList.Images.Add(objIcon)))
                         objLVI.ImageIndex = JunkImageList.Images.Count - 1
                     Else
                         objLVI.ImageIndex = -1
@@ -89,10 +89,9 @@ Module ScanDirAndFile
                         objLVI.ImageIndex = 0
                     End If
                 End If
-                JunkListView.Items.Add(objLVI)
-                objLVI.EnsureVisible()
+                JunkListView.Invoke(New MethodInvoker(Sub() JunkListView.Items.Add(objLVI).EnsureVisible()))
                 JunkFileCounts += 1
-                JunkFileLabel.Text = "Found " & JunkFileCounts
+                JunkFileLabel.Invoke(New MethodInvoker(Sub() JunkFileLabel.Text = "Found " & JunkFileCounts))
                 ' DoEvents keeps the window responsive during long scans, but it lets other UI
                 ' events run in the middle of the scan.
                 Application.DoEvents()
@@ -110,7 +109,7 @@ Module ScanDirAndFile
                 Dim ScanedFile As String
                 For Each ScanedFile In System.IO.Directory.GetFiles(strCurrentDirName, "*.*")
                     Try
-                        TipLabelName.Text = ScanedFile
+                        TipLabelName.Invoke(New MethodInvoker(Sub() TipLabelName.Text = ScanedFile))
                         Application.DoEvents()
                         If AllowScan(ScanedFile) Then
                             ' Each file gets at most one label: the first test in this chain that
@@ -131,7 +130,7 @@ Module ScanDirAndFile
                                     AddListViewItem(True, ScanedFile, "0", "0 Byte file")
                                 End If
                             End If
-                            JunkFileLabel.Text = "Found " & JunkFileCounts
+                            JunkFileLabel.Invoke(New MethodInvoker(Sub() JunkFileLabel.Text = "Found " & JunkFileCounts))
                             Application.DoEvents()
                         End If
                     Catch ex As Exception
@@ -175,7 +174,7 @@ Module ScanDirAndFile
                             ' A listed folder is not descended into, so its contents never appear
                             ' as separate entries.
                             If Not blnListed Then
-                                JunkFileLabel.Text = "Found " & JunkFileCounts
+                                JunkFileLabel.Invoke(New MethodInvoker(Sub() JunkFileLabel.Text = "Found " & JunkFileCounts))
                                 Application.DoEvents()
                                 ScanCurrentDirectoryFile(ScanedDirectory)
                                 ScanSubDirectory(ScanedDirectory)
@@ -342,7 +341,7 @@ Module ScanDirAndFile
         ''' Lists every file under the folder that AllowScan permits, with no filter test.
         ''' </summary>
         Private Sub StartScanFile(ByVal strScanedDirName As String)
-            TipLabelName.Text = strScanedDirName
+            TipLabelName.Invoke(New MethodInvoker(Sub() TipLabelName.Text = strScanedDirName))
             Application.DoEvents()
             ScanCurrentDirFile(strScanedDirName)
             ScanChildDir(strScanedDirName)
@@ -352,7 +351,7 @@ Module ScanDirAndFile
             Try
                 Dim strScanedFile As String
                 For Each strScanedFile In System.IO.Directory.GetFiles(strCurrentDirName)
-                    TipLabelName.Text = strScanedFile
+                    TipLabelName.Invoke(New MethodInvoker(Sub() TipLabelName.Text = strScanedFile))
                     Application.DoEvents()
                     Try
                         If AllowScan(strScanedFile) Then
@@ -456,7 +455,7 @@ Module ScanDirAndFile
                 For Each strProgramDirectory In strSubitemList
                     Try
                         If System.IO.Path.GetFileName(strProgramDirectory).ToLower <> "common files" AndAlso System.IO.Path.GetFileName(strProgramDirectory).ToLower <> "xerox" AndAlso System.IO.Path.GetFileName(strProgramDirectory).ToLower <> "microsoft frontpage" Then
-                            TipLabelName.Text = strProgramDirectory
+                            TipLabelName.Invoke(New MethodInvoker(Sub() TipLabelName.Text = strProgramDirectory))
                             Application.DoEvents()
                             ScanCurrentProgramFileDir(strProgramDirectory)
                             If blnISNullProgramFiles Then AddListViewItem(False, strProgramDirectory, "0", "Invalid Program Files Directory")

@@ -33,7 +33,7 @@ Public Class frmProFiles
     End Sub
    
     Public Sub StartScanJunkFiles()
-        proScanState(True, False, False)
+        Me.Invoke(New MethodInvoker(Sub() proScanState(True, False, False)))
         ReadConfig()
         ScanFiles()
     End Sub
@@ -98,7 +98,7 @@ Public Class frmProFiles
         Catch ex As Exception
         End Try
 
-        proScanState(False, False, True)
+        Me.Invoke(New MethodInvoker(Sub() proScanState(False, False, True)))
     End Sub
 
     Public Sub StopScan()
