@@ -119,16 +119,12 @@ Module ScanDirAndFile
                                 ' gives "TMP File". A name without an extension throws in Remove,
                                 ' and the Catch below skips the file.
                                 AddListViewItem(True, ScanedFile, MyClsGetFileDirInfo.GetFileSize(ScanedFile), System.IO.Path.GetExtension(ScanedFile).ToUpper.Remove(0, 1) & " File")
-                            ElseIf objOptionsParameter.ScanInvalidShortcut Then
-                                If IsInvalidShortcut(ScanedFile) Then
+                            ElseIf objOptionsParameter.ScanInvalidShortcut AndAlso IsInvalidShortcut(ScanedFile) Then
                                     AddListViewItem(True, ScanedFile, MyClsGetFileDirInfo.GetFileSize(ScanedFile), "Invalid Link file")
-                                End If
-                            ElseIf objOptionsParameter.ScanZeroByte Then
                                 ' Zero-byte files whose path contains "sendto" anywhere are never
                                 ' listed.
-                                If CDbl(MyClsGetFileDirInfo.GetFileSize(ScanedFile)) = 0 AndAlso InStr(ScanedFile.ToLower, "sendto") = 0 Then
+                            ElseIf objOptionsParameter.ScanZeroByte AndAlso CDbl(MyClsGetFileDirInfo.GetFileSize(ScanedFile)) = 0 AndAlso InStr(ScanedFile.ToLower, "sendto") = 0 Then
                                     AddListViewItem(True, ScanedFile, "0", "0 Byte file")
-                                End If
                             End If
                             JunkFileLabel.Invoke(New MethodInvoker(Sub() JunkFileLabel.Text = "Found " & JunkFileCounts))
                             Application.DoEvents()

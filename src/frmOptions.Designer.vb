@@ -20,7 +20,6 @@ Partial Class frmOptions
     Friend WithEvents btnAdd As System.Windows.Forms.Button
     Friend WithEvents btnRemove As System.Windows.Forms.Button
     Friend WithEvents grpOtherSettings As System.Windows.Forms.GroupBox
-    Friend WithEvents flpOtherSettings As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents chkProgramGroup As System.Windows.Forms.CheckBox
     Friend WithEvents chkInvalidShortcut As System.Windows.Forms.CheckBox
     Friend WithEvents chkEmptyFolder As System.Windows.Forms.CheckBox
@@ -54,7 +53,6 @@ Partial Class frmOptions
         Me.btnAdd = New System.Windows.Forms.Button
         Me.btnRemove = New System.Windows.Forms.Button
         Me.grpOtherSettings = New System.Windows.Forms.GroupBox
-        Me.flpOtherSettings = New System.Windows.Forms.FlowLayoutPanel
         Me.chkProgramGroup = New System.Windows.Forms.CheckBox
         Me.chkInvalidShortcut = New System.Windows.Forms.CheckBox
         Me.chkEmptyFolder = New System.Windows.Forms.CheckBox
@@ -74,7 +72,6 @@ Partial Class frmOptions
         Me.grpFileType.SuspendLayout()
         Me.grpSkipFolder.SuspendLayout()
         Me.grpOtherSettings.SuspendLayout()
-        Me.flpOtherSettings.SuspendLayout()
         Me.grpDeleteType.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -140,7 +137,15 @@ Partial Class frmOptions
         '
         'grpOtherSettings
         '
-        Me.grpOtherSettings.Controls.Add(Me.flpOtherSettings)
+        Me.grpOtherSettings.Controls.Add(Me.chkProgramGroup)
+        Me.grpOtherSettings.Controls.Add(Me.chkInvalidShortcut)
+        Me.grpOtherSettings.Controls.Add(Me.chkEmptyFolder)
+        Me.grpOtherSettings.Controls.Add(Me.chkProgramFiles)
+        Me.grpOtherSettings.Controls.Add(Me.chkTempFolder)
+        Me.grpOtherSettings.Controls.Add(Me.chkInvalidFolder)
+        Me.grpOtherSettings.Controls.Add(Me.chkZeroByte)
+        Me.grpOtherSettings.Controls.Add(Me.chkSkipSystem)
+        Me.grpOtherSettings.Controls.Add(Me.chkSkipReadOnly)
         Me.grpOtherSettings.Location = New System.Drawing.Point(8, 214)
         Me.grpOtherSettings.Name = "grpOtherSettings"
         Me.grpOtherSettings.Size = New System.Drawing.Size(508, 150)
@@ -148,81 +153,74 @@ Partial Class frmOptions
         Me.grpOtherSettings.TabStop = False
         Me.grpOtherSettings.Text = "Other settings"
         '
-        'flpOtherSettings
-        '
-        Me.flpOtherSettings.Controls.Add(Me.chkProgramGroup)
-        Me.flpOtherSettings.Controls.Add(Me.chkInvalidShortcut)
-        Me.flpOtherSettings.Controls.Add(Me.chkEmptyFolder)
-        Me.flpOtherSettings.Controls.Add(Me.chkProgramFiles)
-        Me.flpOtherSettings.Controls.Add(Me.chkTempFolder)
-        Me.flpOtherSettings.Controls.Add(Me.chkInvalidFolder)
-        Me.flpOtherSettings.Controls.Add(Me.chkZeroByte)
-        Me.flpOtherSettings.Controls.Add(Me.chkSkipSystem)
-        Me.flpOtherSettings.Controls.Add(Me.chkSkipReadOnly)
-        Me.flpOtherSettings.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.flpOtherSettings.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
-        Me.flpOtherSettings.Name = "flpOtherSettings"
-        Me.flpOtherSettings.TabIndex = 0
-        '
         'chkProgramGroup
         '
-        Me.chkProgramGroup.AutoSize = True
+        Me.chkProgramGroup.Location = New System.Drawing.Point(8, 20)
+        Me.chkProgramGroup.Size = New System.Drawing.Size(244, 22)
         Me.chkProgramGroup.Name = "chkProgramGroup"
         Me.chkProgramGroup.TabIndex = 0
         Me.chkProgramGroup.Text = "Find invalid Program Group"
         '
         'chkInvalidShortcut
         '
-        Me.chkInvalidShortcut.AutoSize = True
+        Me.chkInvalidShortcut.Location = New System.Drawing.Point(8, 44)
+        Me.chkInvalidShortcut.Size = New System.Drawing.Size(244, 22)
         Me.chkInvalidShortcut.Name = "chkInvalidShortcut"
         Me.chkInvalidShortcut.TabIndex = 1
         Me.chkInvalidShortcut.Text = "Find shortcuts that do not point to valid target"
         '
         'chkEmptyFolder
         '
-        Me.chkEmptyFolder.AutoSize = True
+        Me.chkEmptyFolder.Location = New System.Drawing.Point(8, 68)
+        Me.chkEmptyFolder.Size = New System.Drawing.Size(244, 22)
         Me.chkEmptyFolder.Name = "chkEmptyFolder"
         Me.chkEmptyFolder.TabIndex = 2
         Me.chkEmptyFolder.Text = "Find empty folder"
         '
         'chkProgramFiles
         '
-        Me.chkProgramFiles.AutoSize = True
+        Me.chkProgramFiles.Location = New System.Drawing.Point(8, 92)
+        Me.chkProgramFiles.Size = New System.Drawing.Size(244, 22)
         Me.chkProgramFiles.Name = "chkProgramFiles"
         Me.chkProgramFiles.TabIndex = 3
         Me.chkProgramFiles.Text = "Find invalid Program Files Directory"
         '
         'chkTempFolder
         '
-        Me.chkTempFolder.AutoSize = True
+        Me.chkTempFolder.Location = New System.Drawing.Point(8, 116)
+        Me.chkTempFolder.Size = New System.Drawing.Size(244, 22)
         Me.chkTempFolder.Name = "chkTempFolder"
         Me.chkTempFolder.TabIndex = 4
         Me.chkTempFolder.Text = "Find files in temporary folder"
         '
         'chkInvalidFolder
         '
-        Me.chkInvalidFolder.AutoSize = True
+        Me.chkInvalidFolder.Location = New System.Drawing.Point(256, 20)
+        Me.chkInvalidFolder.Size = New System.Drawing.Size(244, 22)
         Me.chkInvalidFolder.Name = "chkInvalidFolder"
         Me.chkInvalidFolder.TabIndex = 5
         Me.chkInvalidFolder.Text = "Find invalid folder"
         '
         'chkZeroByte
         '
-        Me.chkZeroByte.AutoSize = True
+        Me.chkZeroByte.Location = New System.Drawing.Point(256, 44)
+        Me.chkZeroByte.Size = New System.Drawing.Size(244, 22)
         Me.chkZeroByte.Name = "chkZeroByte"
         Me.chkZeroByte.TabIndex = 6
         Me.chkZeroByte.Text = "Find Zero length(empty) files"
         '
         'chkSkipSystem
         '
-        Me.chkSkipSystem.AutoSize = True
+        Me.chkSkipSystem.Location = New System.Drawing.Point(256, 68)
+        Me.chkSkipSystem.Size = New System.Drawing.Size(244, 22)
         Me.chkSkipSystem.Name = "chkSkipSystem"
         Me.chkSkipSystem.TabIndex = 7
         Me.chkSkipSystem.Text = "Skip System attribute files"
         '
         'chkSkipReadOnly
         '
-        Me.chkSkipReadOnly.AutoSize = True
+        Me.chkSkipReadOnly.Location = New System.Drawing.Point(256, 92)
+        Me.chkSkipReadOnly.Size = New System.Drawing.Size(244, 22)
         Me.chkSkipReadOnly.Name = "chkSkipReadOnly"
         Me.chkSkipReadOnly.TabIndex = 8
         Me.chkSkipReadOnly.Text = "Skip Read Only attribute files"
@@ -303,14 +301,13 @@ Partial Class frmOptions
         Me.MinimizeBox = False
         Me.Name = "frmOptions"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Options"
         Me.grpFileType.ResumeLayout(False)
         Me.grpSkipFolder.ResumeLayout(False)
         Me.grpSkipFolder.PerformLayout()
-        Me.flpOtherSettings.ResumeLayout(False)
-        Me.flpOtherSettings.PerformLayout()
         Me.grpOtherSettings.ResumeLayout(False)
+        Me.grpOtherSettings.PerformLayout()
         Me.grpDeleteType.ResumeLayout(False)
         Me.grpDeleteType.PerformLayout()
         Me.ResumeLayout(False)

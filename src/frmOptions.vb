@@ -14,7 +14,7 @@ Public Class frmOptions
         Next
         lstSkipFolder.Items.AddRange(SectionKeys("JunkSkipFolder"))
         ' Each check box's text is its key in [JunkOtherSettings].
-        For Each chk As CheckBox In flpOtherSettings.Controls
+        For Each chk As CheckBox In grpOtherSettings.Controls
             chk.Checked = INIRead(strConfig, "JunkOtherSettings", chk.Text) = "True"
         Next
         Select Case INIRead(strConfig, "JunkDeleteType", "Removal")
@@ -54,7 +54,7 @@ Public Class frmOptions
         For Each strFolder As String In lstSkipFolder.Items
             INIWrite(strConfig, "JunkSkipFolder", strFolder, "")
         Next
-        For Each chk As CheckBox In flpOtherSettings.Controls
+        For Each chk As CheckBox In grpOtherSettings.Controls
             INIWrite(strConfig, "JunkOtherSettings", chk.Text, chk.Checked.ToString)
         Next
         INIWrite(strConfig, "JunkDeleteType", "Removal", If(rbDelete.Checked, "Delete", If(rbMoveToFolder.Checked, "MoveToFolder", "Recycle")))
