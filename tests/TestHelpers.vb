@@ -1,0 +1,135 @@
+Imports System.Runtime.InteropServices
+Imports PCL
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the real forms as a user does: the toolbar's own items, and a timer that answers each
+''' dialog that opens while an action runs.
+''' </summary>
+Module TestHelpers
+    Public ReadOnly ConfigPath As String = Path.Combine(Application.StartupPath, "Config.ini")
+
+    ''' <summary>
+    ''' Opens the main window through its own Load.
+    ''' </summary>
+    Function OpenMain() As frmMain
+        Dim form As New frmMain
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    Sub ClickItem(ByVal form As frmMain, ByVal name As String)
+        CType(form.barTopDockSite.Controls(0), ToolStrip).Items(name).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while each dialog that opens, other than the scan dialog, is handed in turn
+    ''' to the next answer. Returns the captions of the dialogs answered.
+    ''' </summary>
+    Function WithAnswers(ByVal action As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
+        Dim pending As New Queue(Of Action(Of Form))(answers)
+        Dim seen As New List(Of String)
+        Dim answered As New HashSet(Of Form)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Modal AndAlso f.Visible AndAlso TypeOf f IsNot frmProFiles AndAlso pending.Count > 0 AndAlso answered.Add(f) Then
+                                       seen.Add(f.Text)
+                                       pending.Dequeue()(f)
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Function Reply(ByVal result As DialogResult) As Action(Of Form)
+        Return Sub(f) f.DialogResult = result
+    End Function
+
+    ''' <summary>
+    ''' Scans the folder through frmMain's Scan, with the folder as the one checked drive.
+    ''' </summary>
+    Function Scan(ByVal form As frmMain, ByVal folder As String, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
+        form.livDrive.Items.Clear()
+        form.livDrive.Items.Add(folder).Checked = True
+        Return WithAnswers(Sub() ClickItem(form, "BIScan"), answers)
+    End Function
+
+    ''' <summary>
+    ''' The result rows, each as "file name|type".
+    ''' </summary>
+    Function Rows(ByVal form As frmMain) As List(Of String)
+        Return form.livScanFile.Items.Cast(Of ListViewItem).Select(Function(i) Path.GetFileName(i.Text) & "|" & i.SubItems(2).Text).OrderBy(Function(s) s).ToList
+    End Function
+
+    Function Status(ByVal form As frmMain) As String
+        Return form.DotNetBarManager1.Bars("statusBar1").Items("LIStatus").Text
+    End Function
+
+    Function NewFolder() As String
+        Dim strPath As String = Path.Combine(Path.GetTempPath, "jc-test-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strPath)
+        Return strPath
+    End Function
+
+    Sub WriteFile(ByVal file As String, ByVal text As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        IO.File.WriteAllText(file, text)
+    End Sub
+
+    Sub Setting(ByVal key As String, ByVal value As Boolean)
+        MyClsAccessINI.INIWrite(ConfigPath, "JunkOtherSettings", key, value.ToString)
+    End Sub
+
+    Private Declare Function dup Lib "libc" (ByVal fd As Integer) As Integer
+    Private Declare Function dup2 Lib "libc" (ByVal oldfd As Integer, ByVal newfd As Integer) As Integer
+
+    ''' <summary>
+    ''' What the action and the programs it starts write on the process's standard output.
+    ''' </summary>
+    Function CaptureStdout(ByVal action As Action, ByVal expected As String) As String
+        Dim strFile As String = Path.GetTempFileName
+        Dim saved As Integer = dup(1)
+        Using fs As New FileStream(strFile, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
+            dup2(fs.SafeFileHandle.DangerousGetHandle.ToInt32, 1)
+            Try
+                action()
+                ' A started program writes in its own time.
+                Dim started As Date = Now
+                While Not IO.File.ReadAllText(strFile).Contains(expected) AndAlso (Now - started).TotalSeconds < 5
+                    Threading.Thread.Sleep(50)
+                End While
+            Finally
+                dup2(saved, 1)
+            End Try
+        End Using
+        Return IO.File.ReadAllText(strFile)
+    End Function
+End Module
+
+''' <summary>
+''' Each test works on the Config.ini beside the executable and gets the shipped one back after.
+''' </summary>
+' (Under dotnet test the executable is the test host, so Config.ini goes beside it.)
+Public MustInherit Class ConfigTest
+    Implements IDisposable
+    Private strSaved As String = If(File.Exists(ConfigPath), File.ReadAllText(ConfigPath), Nothing)
+    Protected Form As frmMain
+
+    Public Sub New()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Config.ini"), ConfigPath, True)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Form IsNot Nothing Then Form.Dispose()
+        If strSaved Is Nothing Then File.Delete(ConfigPath) Else File.WriteAllText(ConfigPath, strSaved)
+    End Sub
+End Class
