@@ -67,7 +67,7 @@ Module TestHelpers
     ''' The result rows, each as "file name|type".
     ''' </summary>
     Function Rows(ByVal form As frmMain) As List(Of String)
-        Return form.livScanFile.Items.Cast(Of ListViewItem).Select(Function(i) Path.GetFileName(i.Text) & "|" & i.SubItems(2).Text).OrderBy(Function(s) s).ToList
+        Return form.livScanFile.Items.Cast(Of ListViewItem).Select(Function(i) Path.GetFileName(i.Text) & "|" & i.SubItems(2).Text).OrderBy(Function(s) s, StringComparer.Ordinal).ToList
     End Function
 
     Function Status(ByVal form As frmMain) As String
@@ -87,6 +87,30 @@ Module TestHelpers
 
     Sub Setting(ByVal key As String, ByVal value As Boolean)
         MyClsAccessINI.INIWrite(ConfigPath, "JunkOtherSettings", key, value.ToString)
+    End Sub
+
+    ''' <summary>
+    ''' Writes a shell link (.lnk) with an ID list and, when a base path is given, a LinkInfo holding
+    ''' that local base path and the common path suffix.
+    ''' </summary>
+    Sub WriteLink(ByVal file As String, ByVal basePath As String, Optional ByVal suffix As String = "")
+        Dim data As New List(Of Byte)
+        data.AddRange(BitConverter.GetBytes(&H4C))
+        data.AddRange(New Guid("00021401-0000-0000-C000-000000000046").ToByteArray)
+        data.AddRange(BitConverter.GetBytes(If(basePath Is Nothing, 1, 3)))
+        data.AddRange(New Byte(&H4C - 25) {})
+        data.AddRange(BitConverter.GetBytes(CShort(4)))
+        data.AddRange(New Byte() {1, 2, 3, 4})
+        If basePath IsNot Nothing Then
+            Dim base() As Byte = Text.Encoding.UTF8.GetBytes(basePath & Chr(0))
+            Dim tail() As Byte = Text.Encoding.UTF8.GetBytes(suffix & Chr(0))
+            For Each n As Integer In {28 + base.Length + tail.Length, 28, 1, 28, 28, 0, 28 + base.Length}
+                data.AddRange(BitConverter.GetBytes(n))
+            Next
+            data.AddRange(base)
+            data.AddRange(tail)
+        End If
+        IO.File.WriteAllBytes(file, data.ToArray)
     End Sub
 
     Private Declare Function dup Lib "libc" (ByVal fd As Integer) As Integer
