@@ -56,6 +56,6 @@ Public Class EmptyRecycle
     Private Const SHERB_NOSOUND As Integer = &H4
 
     Public Shared Sub CleanRecyle()
-        SHEmptyRecycleBin(IntPtr.Zero, Nothing, SHERB_NOCONFIRMATION Or SHERB_NOPROGRESSUI Or SHERB_NOSOUND)
+        SHEmptyRecycleBin(IntPtr.Zero, "", SHERB_NOCONFIRMATION Or SHERB_NOPROGRESSUI Or SHERB_NOSOUND)
     End Sub
 End Class

@@ -181,21 +181,31 @@ static void make_folders(const char *path) {
     mkdir(p, 0700);
 }
 
+/* The program builds Windows paths with "\": here they take "/". */
+static void unix_path(char *out, size_t size, const char *path) {
+    snprintf(out, size, "%s", path ? path : "");
+    for (char *s = out; *s; s++)
+        if (*s == '\\') *s = '/';
+}
+
 int SHFileOperationA(SHFILEOPSTRUCTA *op) {
-    char trash[4096];
+    char trash[4096], from[4096], to[4096];
     struct stat st;
-    if (!op || !op->pFrom || lstat(op->pFrom, &st) != 0) return 2;
+    if (!op) return 1;
+    unix_path(from, sizeof from, op->pFrom);
+    unix_path(to, sizeof to, op->pTo);
+    if (lstat(from, &st) != 0) return 2;
     if (op->wFunc == FO_MOVE) {
-        if (!op->pTo || stat(op->pTo, &st) != 0 || !S_ISDIR(st.st_mode)) return 3;
-        return move_into(op->pFrom, op->pTo) == 0 ? 0 : 5;
+        if (stat(to, &st) != 0 || !S_ISDIR(st.st_mode)) return 3;
+        return move_into(from, to) == 0 ? 0 : 5;
     }
     if (op->wFunc != FO_DELETE) return 1;
     if (op->fFlags & FOF_ALLOWUNDO) {
         trash_folder(trash, sizeof trash);
         make_folders(trash);
-        return move_into(op->pFrom, trash) == 0 ? 0 : 5;
+        return move_into(from, trash) == 0 ? 0 : 5;
     }
-    return remove_tree(op->pFrom) == 0 ? 0 : 5;
+    return remove_tree(from) == 0 ? 0 : 5;
 }
 
 int SHEmptyRecycleBinA(void *hwnd, const char *root, int flags) {

@@ -21,7 +21,9 @@ Module TestHelpers
     End Function
 
     Sub ClickItem(ByVal form As frmMain, ByVal name As String)
-        CType(form.barTopDockSite.Controls(0), ToolStrip).Items(name).PerformClick()
+        Dim item As ToolStripItem = CType(form.barTopDockSite.Controls(0), ToolStrip).Items(name)
+        Assert.True(item.Enabled, name & " is disabled")
+        item.PerformClick()
     End Sub
 
     ''' <summary>
@@ -68,6 +70,15 @@ Module TestHelpers
     ''' </summary>
     Function Rows(ByVal form As frmMain) As List(Of String)
         Return form.livScanFile.Items.Cast(Of ListViewItem).Select(Function(i) Path.GetFileName(i.Text) & "|" & i.SubItems(2).Text).OrderBy(Function(s) s, StringComparer.Ordinal).ToList
+    End Function
+
+    ''' <summary>
+    ''' Lists the file in the result list as the scan does, then ticks it.
+    ''' </summary>
+    Function AddRow(ByVal form As frmMain, ByVal file As String, Optional ByVal size As String = "0") As ListViewItem
+        Dim item As ListViewItem = form.livScanFile.Items.Add(New ListViewItem(New String() {file, size, "TMP File", Now.ToString}))
+        item.Checked = True
+        Return item
     End Function
 
     Function Status(ByVal form As frmMain) As String
