@@ -19,14 +19,14 @@ Public Class ProgressDialog
     Private lblText As New Label With {.Dock = DockStyle.Top, .Height = 24}
     Private lblLine As New Label With {.Dock = DockStyle.Top, .Height = 24, .AutoEllipsis = True}
     Private pbProgress As New ProgressBar With {.Dock = DockStyle.Top}
-    Private WithEvents btnCancel As New Button With {.Text = "Cancel", .Dock = DockStyle.Bottom}
+    Private WithEvents btnCancel As New Button With {.Text = "Cancel", .Dock = DockStyle.Bottom, .Height = 30}
 
     Public Sub New()
         FormBorderStyle = FormBorderStyle.FixedDialog
         ControlBox = False
         ShowInTaskbar = False
         StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(420, 104)
+        ClientSize = New Size(420, 110)
         Controls.AddRange(New Control() {pbProgress, lblLine, lblText, btnCancel})
     End Sub
 

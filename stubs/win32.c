@@ -209,7 +209,7 @@ int SHFileOperationA(SHFILEOPSTRUCTA *op) {
 }
 
 int SHEmptyRecycleBinA(void *hwnd, const char *root, int flags) {
-    char trash[4096], path[4200];
+    char trash[4096], path[4400];
     (void)hwnd; (void)root; (void)flags;
     trash_folder(trash, sizeof trash);
     DIR *d = opendir(trash);
