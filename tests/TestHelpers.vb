@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices
 Imports PCL
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
