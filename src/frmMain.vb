@@ -79,6 +79,8 @@ Public Class frmMain
             Dim strDriveType As String = GetADriveType(s)
             If strDriveType = "Local Disk" Then
                 Try
+                    ' A drive whose size cannot be read is listed with its size columns empty.
+                    ReDim item(4)
                     item(0) = s
                     item(1) = strDriveType
                     totalSpaceGB = totalSpaceGB + CType(GetDiskTotalSpaceGB(s), Double)

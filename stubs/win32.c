@@ -71,7 +71,7 @@ int GetDriveTypeA(const char *root) {
     return type;
 }
 
-int64_t GetDiskFreeSpaceExA(const char *dir, int64_t *freeToCaller, int64_t *total, int64_t *totalFree) {
+int GetDiskFreeSpaceExA(const char *dir, int64_t *freeToCaller, int64_t *total, int64_t *totalFree) {
     struct statvfs s;
     if (!dir || statvfs(dir, &s) != 0) return 0;
     if (freeToCaller) *freeToCaller = (int64_t)s.f_bavail * s.f_frsize;

@@ -14,6 +14,8 @@ Public Class MainWindowTests
         Assert.True(drive.ImageIndex >= 0)
         Assert.Equal(Format(info.TotalSize / 1024 / 1024 / 1024, "###,###,##0.0") & " GB", drive.SubItems(2).Text)
         Assert.Equal(Format(info.TotalFreeSpace / 1024 / 1024 / 1024, "###,###,##0.0") & " GB", drive.SubItems(3).Text)
+        ' A drive that cannot be read gives an error, not the sizes of the one read before it.
+        Assert.Throws(Of IOException)(Function() GetDiskTotalSpaceGB(Path.Combine(drive.Text, "no-such-folder")))
         For Each name As String In {"BISelectAll", "BIDeselectAll", "BIDelete", "BIProperty", "BIOpenFolder"}
             Assert.False(Form.DotNetBarManager1.GetItem(name).Enabled, name)
         Next
