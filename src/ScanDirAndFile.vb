@@ -78,6 +78,8 @@ Module ScanDirAndFile
                     Dim objIcon As Icon = PCL.MyClsIcon.GetDefaultIcon(FileOrDirectoryName, PCL.MyClsIcon.IconSize.Small, "")
                     If Not objIcon Is Nothing Then
                         JunkListView.Invoke(New MethodInvoker(Sub() JunkImageList.Images.Add(objIcon)))
+                        ' The image list keeps its own copy.
+                        objIcon.Dispose()
                         objLVI.ImageIndex = JunkImageList.Images.Count - 1
                     Else
                         objLVI.ImageIndex = -1
@@ -116,9 +118,8 @@ Module ScanDirAndFile
                             ' applies wins.
                             If IsJunkFileType(ScanedFile) Then
                                 ' The type column comes from the extension, e.g. "C:\a\b.tmp"
-                                ' gives "TMP File". A name without an extension throws in Remove,
-                                ' and the Catch below skips the file.
-                                AddListViewItem(True, ScanedFile, MyClsGetFileDirInfo.GetFileSize(ScanedFile), System.IO.Path.GetExtension(ScanedFile).ToUpper.Remove(0, 1) & " File")
+                                ' gives "TMP File"; a name without an extension gives "File".
+                                AddListViewItem(True, ScanedFile, MyClsGetFileDirInfo.GetFileSize(ScanedFile), LTrim(System.IO.Path.GetExtension(ScanedFile).ToUpper.TrimStart("."c) & " File"))
                             ElseIf objOptionsParameter.ScanInvalidShortcut AndAlso IsInvalidShortcut(ScanedFile) Then
                                     AddListViewItem(True, ScanedFile, MyClsGetFileDirInfo.GetFileSize(ScanedFile), "Invalid Link file")
                                 ' Zero-byte files whose path contains "sendto" anywhere are never
@@ -229,7 +230,8 @@ Module ScanDirAndFile
             ' StartScanOther lists them itself.
             If objOptionsParameter.ScanTempDir Then
                 Try
-                    If InStr(DirectoryName.ToLower, System.IO.Path.GetTempPath.ToLower) > 0 OrElse InStr(DirectoryName.ToLower, (System.IO.Directory.GetParent(Environment.SystemDirectory).ToString & "\temp").ToLower) > 0 Then
+                    ' The temp path ends with a separator, so the folder's own name gets one too.
+                    If InStr(DirectoryName.ToLower & System.IO.Path.DirectorySeparatorChar, System.IO.Path.GetTempPath.ToLower) > 0 OrElse InStr(DirectoryName.ToLower, (System.IO.Directory.GetParent(Environment.SystemDirectory).ToString & "\temp").ToLower) > 0 Then
                         Return True
                     End If
                 Catch ex As Exception
@@ -244,11 +246,11 @@ Module ScanDirAndFile
                     ' name throws at Chars(0) and yields False.
                     objShellShortcut = New ShellShortcut(FileName)
                     If System.IO.Path.GetFileNameWithoutExtension(objShellShortcut.Path).Chars(0) <> "_" Then
-                        If Not System.IO.File.Exists(objShellShortcut.Path) Then
+                        If Not System.IO.File.Exists(objShellShortcut.Path) AndAlso Not System.IO.Directory.Exists(objShellShortcut.Path) Then
                             ' Retries the target on the shortcut's own drive. For example,
                             ' "D:\x\a.lnk" pointing to "C:\app\a.exe" also checks "D:\app\a.exe"
                             ' before flagging the link.
-                            If Not System.IO.File.Exists(FileName.Chars(0) & objShellShortcut.Path.Remove(0, 1)) Then
+                            If Not System.IO.File.Exists(FileName.Chars(0) & objShellShortcut.Path.Remove(0, 1)) AndAlso Not System.IO.Directory.Exists(FileName.Chars(0) & objShellShortcut.Path.Remove(0, 1)) Then
                                 Return True
                             End If
                         End If
@@ -351,7 +353,7 @@ Module ScanDirAndFile
                     Application.DoEvents()
                     Try
                         If AllowScan(strScanedFile) Then
-                            AddListViewItem(True, strScanedFile, MyClsGetFileDirInfo.GetFileSize(strScanedFile), System.IO.Path.GetExtension(strScanedFile).ToUpper.Remove(0, 1) & " File")
+                            AddListViewItem(True, strScanedFile, MyClsGetFileDirInfo.GetFileSize(strScanedFile), LTrim(System.IO.Path.GetExtension(strScanedFile).ToUpper.TrimStart("."c) & " File"))
                         End If
                     Catch
                     End Try

@@ -39,6 +39,7 @@ Public Class ScanRuleTests
         WriteFile(Path.Combine(strRoot, "app", "run.exe"), "exe")
         WriteLink(Path.Combine(strRoot, "good.lnk"), Path.Combine(strRoot, "app") & "/", "run.exe")
         WriteLink(Path.Combine(strRoot, "broken.lnk"), Path.Combine(strRoot, "gone", "run.exe"))
+        WriteLink(Path.Combine(strRoot, "folder.lnk"), Path.Combine(strRoot, "app"))
         Scan(Form, strRoot)
         Assert.Equal({"broken.lnk|Invalid Link file"}, Rows(Form))
     End Sub
