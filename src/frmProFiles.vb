@@ -23,7 +23,7 @@ Public Class frmProFiles
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' The timer is disposed on its first tick, so the scan thread starts once, about a second
-        ' after the form loads.
+        ' after the form loads (or after Resume, when Pause was pressed before then).
         Timer1.Dispose()
         ScanThread = New Threading.Thread(AddressOf StartScanJunkFiles)
         ' A background thread does not keep the process alive if the main window closes mid-scan.
@@ -65,24 +65,30 @@ Public Class frmProFiles
                 End Try
             Next
 
-            ' CBool throws on a missing or non-boolean value, and the outer Try then skips every
-            ' setting after it.
-            objOptionsParameter.ScanInvalidProgramsGroups = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Find invalid Program Group"))
-            objOptionsParameter.ScanInvalidShortcut = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Find shortcuts that do not point to valid target"))
+            ' A missing or non-boolean value leaves that rule off; the settings after it are still
+            ' read.
+            objOptionsParameter.ScanInvalidProgramsGroups = ReadSetting("Find invalid Program Group")
+            objOptionsParameter.ScanInvalidShortcut = ReadSetting("Find shortcuts that do not point to valid target")
 
-            objOptionsParameter.ScanNullDir = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Find empty folder"))
-            objOptionsParameter.ScanProgramFiles = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Find invalid Program Files Directory"))
-            objOptionsParameter.ScanTempDir = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Find files in temporary folder"))
-            objOptionsParameter.ScanUnlessDir = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Find invalid folder"))
-            objOptionsParameter.ScanZeroByte = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Find Zero length(empty) files"))
-            objOptionsParameter.SkipSysFiles = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Skip System attribute files"))
-            objOptionsParameter.SkipReadOnly = CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", "Skip Read Only attribute files"))
+            objOptionsParameter.ScanNullDir = ReadSetting("Find empty folder")
+            objOptionsParameter.ScanProgramFiles = ReadSetting("Find invalid Program Files Directory")
+            objOptionsParameter.ScanTempDir = ReadSetting("Find files in temporary folder")
+            objOptionsParameter.ScanUnlessDir = ReadSetting("Find invalid folder")
+            objOptionsParameter.ScanZeroByte = ReadSetting("Find Zero length(empty) files")
+            objOptionsParameter.SkipSysFiles = ReadSetting("Skip System attribute files")
+            objOptionsParameter.SkipReadOnly = ReadSetting("Skip Read Only attribute files")
 
 
         Catch ex As Exception
         End Try
 
     End Sub
+    Private Function ReadSetting(ByVal Key As String) As Boolean
+        Try
+            Return CBool(INIRead(Application.StartupPath + "\Config.ini", "JunkOtherSettings", Key))
+        Catch ex As Exception
+        End Try
+    End Function
     Private Sub ScanFiles()
         ObjMyClsScanDirAndFile = New ScanDirAndFile.MyClsScanDirAndFile(objFrmMain.livScanFile, lblTip, objFrmMain.ilListView, lblJunkCounts)
 
@@ -102,6 +108,8 @@ Public Class frmProFiles
     End Sub
 
     Public Sub StopScan()
+        ' A scan that the timer has not started yet never starts.
+        Timer1.Dispose()
         objFrmMain.DotNetBarManager1.Bars("statusBar1").Items("LIStatus").Text = "Aborting the scan thread..."
         Application.DoEvents()
         ' This waits until the scanner finishes adding an item before aborting, pumping messages
@@ -123,7 +131,10 @@ Public Class frmProFiles
     End Sub
 
     Public Sub PauseScan(ByVal Pause As Boolean)
-        If Pause Then
+        ' Before the first tick there is no thread yet: pausing holds back the timer that starts it.
+        If ScanThread Is Nothing Then
+            Timer1.Enabled = Not Pause
+        ElseIf Pause Then
             ScanThread.Suspend()
         Else
             ScanThread.Resume()
