@@ -160,8 +160,8 @@ Public Class frmMain
                 ' Options apply without a restart.
                 objOptionsParameter.DeleteType = MyClsAccessINI.INIRead(Application.StartupPath & "\Config.ini", "JunkDeleteType", "Removal")
                 objOptionsParameter.MovePath = MyClsAccessINI.INIRead(Application.StartupPath & "\Config.ini", "JunkDeleteType", "MovePath")
-                ' For this delete type, an empty MovePath falls back to BKJunkCleaner under the
-                ' startup folder, and the folder is created before DelJunkFile runs.
+                ' For this delete type, an empty MovePath, or one that cannot be created, falls back
+                ' to BKJunkCleaner under the startup folder, created before DelJunkFile runs.
                 If objOptionsParameter.DeleteType = "MoveToFolder" Then
                     If objOptionsParameter.MovePath = "" Then
                         objOptionsParameter.MovePath = Application.StartupPath & "\BKJunkCleaner"
@@ -170,7 +170,8 @@ Public Class frmMain
                         Try
                             System.IO.Directory.CreateDirectory(objOptionsParameter.MovePath)
                         Catch ex As Exception
-                            System.IO.Directory.CreateDirectory(Application.StartupPath & "\BKJunkCleaner")
+                            objOptionsParameter.MovePath = Application.StartupPath & "\BKJunkCleaner"
+                            System.IO.Directory.CreateDirectory(objOptionsParameter.MovePath)
                         End Try
                     End If
                 End If
@@ -306,9 +307,10 @@ Public Class frmMain
                 Threading.Thread.Sleep(1000)
 
                 For Each chItem In lviChecked
+                    ' Each pass removes its row, so i plus the rows still checked is the total.
                     ' A True return ends the run. Rows already processed stay removed, and the
                     ' status total and pie chart are not refreshed.
-                    If objPD.UpdateProgress(i, lviChecked.Count, "Removing " & chItem.Text) Then
+                    If objPD.UpdateProgress(i, i + lviChecked.Count, "Removing " & chItem.Text) Then
                         objPD.Dispose()
                         Exit Sub
                     End If
@@ -326,6 +328,7 @@ Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                 Next
             Else
+                objPD.Dispose()
                 Exit Sub
             End If
 
@@ -347,7 +350,7 @@ Public Class frmMain
                 Threading.Thread.Sleep(1000)
 
                 For Each chItem In lviChecked
-                    If objPD.UpdateProgress(i, lviChecked.Count, "Removing " & chItem.Text) Then
+                    If objPD.UpdateProgress(i, i + lviChecked.Count, "Removing " & chItem.Text) Then
                         objPD.Dispose()
                         Exit Sub
                     End If
@@ -365,6 +368,7 @@ Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                 Next
             Else
+                objPD.Dispose()
                 Exit Sub
             End If
 
@@ -381,7 +385,7 @@ Public Class frmMain
 
 
                 For Each chItem In lviChecked
-                    If objPD.UpdateProgress(i, lviChecked.Count, "Moving " & chItem.Text) Then
+                    If objPD.UpdateProgress(i, i + lviChecked.Count, "Moving " & chItem.Text) Then
                         objPD.Dispose()
                         Exit Sub
                     End If
@@ -401,6 +405,7 @@ Public Class frmMain
                     i = i + 1
                 Next
             Else
+                objPD.Dispose()
                 Exit Sub
             End If
         End If
