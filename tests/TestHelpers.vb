@@ -34,8 +34,16 @@ Module TestHelpers
         Dim seen As New List(Of String)
         Dim answered As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 50}
+        Dim started As Date = Now
+        Dim hung As Boolean
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   ' A scan dialog still open after a minute has hung: it is
+                                   ' closed, and the test fails.
+                                   If TypeOf f Is frmProFiles AndAlso (Now - started).TotalMinutes > 1 Then
+                                       hung = True
+                                       f.Close()
+                                   End If
                                    If f.Modal AndAlso f.Visible AndAlso TypeOf f IsNot frmProFiles AndAlso pending.Count > 0 AndAlso answered.Add(f) Then
                                        seen.Add(f.Text)
                                        pending.Dequeue()(f)
@@ -48,6 +56,7 @@ Module TestHelpers
         Finally
             t.Dispose()
         End Try
+        Assert.False(hung, "The scan dialog hung")
         Return seen
     End Function
 
@@ -160,6 +169,8 @@ Public MustInherit Class ConfigTest
 
     Public Sub New()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Config.ini"), ConfigPath, True)
+        ' As on Windows under a debugger, a control touched from a thread other than its own throws.
+        Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
