@@ -190,7 +190,7 @@ Module Module1
         Public ScanInvalidShortcut As Boolean
         Public ScanZeroByte As Boolean
         Public ScanTempDir As Boolean
-        Public ScanUnlessDir As Boolean
+        Public ScanUselessDir As Boolean
         Public ScanNullDir As Boolean
         Public ScanInvalidProgramsGroups As Boolean
         Public ScanProgramFiles As Boolean

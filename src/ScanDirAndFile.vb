@@ -41,11 +41,11 @@ Module ScanDirAndFile
         ''' groups and Program Files are handled by StartScanOther, which is called separately.
         ''' </summary>
         Public Sub StartScanFileorFolder(ByVal ScanedDirName As String)
-            If objOptionsParameter.Filter.Count = 0 AndAlso Not objOptionsParameter.ScanInvalidProgramsGroups AndAlso Not objOptionsParameter.ScanInvalidShortcut AndAlso Not objOptionsParameter.ScanNullDir AndAlso Not objOptionsParameter.ScanProgramFiles AndAlso Not objOptionsParameter.ScanTempDir AndAlso Not objOptionsParameter.ScanUnlessDir AndAlso Not objOptionsParameter.ScanZeroByte Then
+            If objOptionsParameter.Filter.Count = 0 AndAlso Not objOptionsParameter.ScanInvalidProgramsGroups AndAlso Not objOptionsParameter.ScanInvalidShortcut AndAlso Not objOptionsParameter.ScanNullDir AndAlso Not objOptionsParameter.ScanProgramFiles AndAlso Not objOptionsParameter.ScanTempDir AndAlso Not objOptionsParameter.ScanUselessDir AndAlso Not objOptionsParameter.ScanZeroByte Then
                 JunkListView.Invoke(New MethodInvoker(Sub() MessageBox.Show("Please choose a scan option at least!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)))
                 Exit Sub
             End If
-            If objOptionsParameter.Filter.Count > 0 OrElse objOptionsParameter.ScanInvalidShortcut OrElse objOptionsParameter.ScanNullDir OrElse objOptionsParameter.ScanUnlessDir OrElse objOptionsParameter.ScanZeroByte Then
+            If objOptionsParameter.Filter.Count > 0 OrElse objOptionsParameter.ScanInvalidShortcut OrElse objOptionsParameter.ScanNullDir OrElse objOptionsParameter.ScanUselessDir OrElse objOptionsParameter.ScanZeroByte Then
                 ScanEachFile(ScanedDirName)
             End If
         End Sub
@@ -146,9 +146,9 @@ Module ScanDirAndFile
                     Try
                         If Not MyClsGetFileDirInfo.IsSysDir(ScanedDirectory) AndAlso Not IsSkipDirectory(ScanedDirectory) Then
                             Dim blnListed As Boolean = False
-                            If objOptionsParameter.ScanUnlessDir Then
+                            If objOptionsParameter.ScanUselessDir Then
                                 Try
-                                    If IsUnlessDirectory(ScanedDirectory) Then
+                                    If IsUselessDirectory(ScanedDirectory) Then
                                         AddListViewItem(False, ScanedDirectory, MyClsGetFileDirInfo.GetDirSize(ScanedDirectory), "Invalid folder")
                                         blnListed = True
                                     End If
@@ -320,7 +320,7 @@ Module ScanDirAndFile
         ''' Only the folder's own name is tested. "?" stands for exactly one character, so
         ''' "found.000" matches and "found.0001" does not.
         ''' </summary>
-        Private Function IsUnlessDirectory(ByVal DirectoryName As String) As Boolean
+        Private Function IsUselessDirectory(ByVal DirectoryName As String) As Boolean
             Try
                 For Each UselessDirType As String In UselessDirTypes
                     Try

@@ -73,7 +73,7 @@ Public Class frmProFiles
             objOptionsParameter.ScanNullDir = ReadSetting("Find empty folder")
             objOptionsParameter.ScanProgramFiles = ReadSetting("Find invalid Program Files Directory")
             objOptionsParameter.ScanTempDir = ReadSetting("Find files in temporary folder")
-            objOptionsParameter.ScanUnlessDir = ReadSetting("Find invalid folder")
+            objOptionsParameter.ScanUselessDir = ReadSetting("Find invalid folder")
             objOptionsParameter.ScanZeroByte = ReadSetting("Find Zero length(empty) files")
             objOptionsParameter.SkipSysFiles = ReadSetting("Skip System attribute files")
             objOptionsParameter.SkipReadOnly = ReadSetting("Skip Read Only attribute files")
