@@ -55,7 +55,7 @@ Public Class EmptyRecycle
     Private Const SHERB_NOPROGRESSUI As Integer = &H2
     Private Const SHERB_NOSOUND As Integer = &H4
 
-    Public Shared Sub CleanRecyle()
+    Public Shared Sub CleanRecycle()
         SHEmptyRecycleBin(IntPtr.Zero, "", SHERB_NOCONFIRMATION Or SHERB_NOPROGRESSUI Or SHERB_NOSOUND)
     End Sub
 End Class

@@ -11,7 +11,7 @@ Module Module1
     ''' Both space functions refill these shared fields on every call, so each result reflects only
     ''' its own call; a failed call throws rather than report the values of an earlier one.
     ''' </summary>
-    Private BytesFreeToCalller, TotalBytes, TotalFreeBytes As Long
+    Private BytesFreeToCaller, TotalBytes, TotalFreeBytes As Long
 
     Private Declare Function GetDriveType Lib "kernel32.dll" Alias "GetDriveTypeA" (ByVal nDrive As String) As Integer
     Private Const DRIVE_CDROM As Integer = 5
@@ -21,14 +21,14 @@ Module Module1
     Private Const DRIVE_REMOVABLE As Integer = 2
 
     Public Function GetDiskTotalSpaceGB(ByVal RootPathName As String) As String
-        If GetDiskFreeSpaceEx(RootPathName, BytesFreeToCalller, TotalBytes, TotalFreeBytes) = 0 Then Throw New IOException("Cannot read the disk space of " & RootPathName)
+        If GetDiskFreeSpaceEx(RootPathName, BytesFreeToCaller, TotalBytes, TotalFreeBytes) = 0 Then Throw New IOException("Cannot read the disk space of " & RootPathName)
         ' The byte count is divided by 1024 three times (1,073,741,824) to give one decimal of GB,
         ' e.g. 53,687,091,200 bytes gives "50.0".
         Return Format(TotalBytes / 1024 / 1024 / 1024, "###,###,##0.0")
     End Function
 
     Public Function GetDiskFreeSpaceGB(ByVal RootPathName As String) As String
-        If GetDiskFreeSpaceEx(RootPathName, BytesFreeToCalller, TotalBytes, TotalFreeBytes) = 0 Then Throw New IOException("Cannot read the disk space of " & RootPathName)
+        If GetDiskFreeSpaceEx(RootPathName, BytesFreeToCaller, TotalBytes, TotalFreeBytes) = 0 Then Throw New IOException("Cannot read the disk space of " & RootPathName)
         Return Format(TotalFreeBytes / 1024 / 1024 / 1024, "###,###,##0.0")
     End Function
 

@@ -337,7 +337,7 @@ Public Class frmMain
             ' confirmation that follows.
             msgValue = MessageBox.Show("Do you want to empty Recycle Bin first?", "Confirm Empty", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If msgValue = DialogResult.Yes Then
-                EmptyRecycle.CleanRecyle()
+                EmptyRecycle.CleanRecycle()
                 Threading.Thread.Sleep(1000)
             End If
             msgValue = MessageBox.Show("Strongly recommend to close other applications before removing! Delete files to Recycle Bin?", "Confirm files delete", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
