@@ -204,7 +204,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub livScanReg_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) _
+    Private Sub livScanFile_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) _
     Handles livScanFile.ColumnClick
         Call clsListViewItemSorter.sortListView(Me.livScanFile, e)
     End Sub
@@ -214,7 +214,7 @@ Public Class frmMain
     ''' this click; the count is adjusted by one. For example, with 5 checked, unchecking one passes
     ''' 4.
     ''' </summary>
-    Private Sub livScanReg_ItemCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles livScanFile.ItemCheck
+    Private Sub livScanFile_ItemCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles livScanFile.ItemCheck
         If e.CurrentValue = CheckState.Checked Then
             proListView(Me.livScanFile.Items.Count, Me.livScanFile.CheckedItems.Count - 1)
         Else
