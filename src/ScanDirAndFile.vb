@@ -279,15 +279,15 @@ Module ScanDirAndFile
         ''' </summary>
         Private Function AllowScan(ByVal FilePath As String) As Boolean
             Try
-                Dim _tmpFileName As String
+                Dim strFileName As String
                 Dim blnISSysFile As Boolean
                 Dim blnISReadonlyFile As Boolean
-                _tmpFileName = System.IO.Path.GetFileName(FilePath).ToLower
+                strFileName = System.IO.Path.GetFileName(FilePath).ToLower
                 ' With an explicit thumbs.db filter, this file bypasses the system and read-only
                 ' rules below.
-                If _tmpFileName = "thumbs.db" AndAlso AllowThumbs Then
+                If strFileName = "thumbs.db" AndAlso AllowThumbs Then
                     Return True
-                ElseIf _tmpFileName = "data.bak" OrElse _tmpFileName = "wpa.bak" Then
+                ElseIf strFileName = "data.bak" OrElse strFileName = "wpa.bak" Then
                     Return False
                 Else
                     blnISSysFile = MyClsGetFileDirInfo.IsSysFile(FilePath)
@@ -400,13 +400,13 @@ Module ScanDirAndFile
                     ' Fallback: every path segment containing the user name becomes "All Users".
                     ' The rebuilt path ends with "\".
                     Dim StartMenuDirSplit() As String = strStartMenu.Split("\")
-                    Dim FMainDir As Int16
-                    For FMainDir = 0 To StartMenuDirSplit.Length - 1
+                    Dim intSegment As Int16
+                    For intSegment = 0 To StartMenuDirSplit.Length - 1
                         Try
-                            If InStr(StartMenuDirSplit(FMainDir), Environment.UserName) > 0 Then
+                            If InStr(StartMenuDirSplit(intSegment), Environment.UserName) > 0 Then
                                 strProgramDirectory = strProgramDirectory & "All Users\"
                             Else
-                                strProgramDirectory = strProgramDirectory & StartMenuDirSplit(FMainDir) & "\"
+                                strProgramDirectory = strProgramDirectory & StartMenuDirSplit(intSegment) & "\"
                             End If
                         Catch ex As Exception
 

@@ -108,7 +108,7 @@ Public Class frmMain
 
     Private Sub DotNetBarManager1_ItemClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DotNetBarManager1.ItemClick
         Dim bi As BaseItem
-        Dim doc As frmProFiles
+        Dim objfrmProFiles As frmProFiles
         Dim i As ListViewItem
         bi = CType(sender, BaseItem)
         If bi Is Nothing Or bi.Name = "" Or bi.SystemItem Then Exit Sub
@@ -131,8 +131,8 @@ Public Class frmMain
                     End Try
                 Next
 
-                doc = New frmProFiles
-                doc.ShowDialog()
+                objfrmProFiles = New frmProFiles
+                objfrmProFiles.ShowDialog()
 
                 ' Cleared after the modal scan dialog closes, so the next scan starts with no
                 ' filters, skip folders or drives carried over.
