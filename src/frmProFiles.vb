@@ -39,28 +39,26 @@ Public Class frmProFiles
     End Sub
     Private Sub ReadConfig()
         Try
-            Dim tmp As String = INIRead(Application.StartupPath + "\Config.ini", "JunkFileType")
-            Dim x() As String = tmp.Split(Chr(0))
+            Dim strKeys() As String = INIRead(Application.StartupPath + "\Config.ini", "JunkFileType").Split(Chr(0))
 
             ' The last piece after splitting on Chr(0) is skipped. An empty section gives one
             ' piece, so nothing is added.
-            For i As Short = 0 To x.Length - 2
+            For i As Short = 0 To strKeys.Length - 2
                 Try
                     ' Only the exact string "True" enables a type. "true" or "1" leaves it off.
-                    If INIRead(Application.StartupPath + "\Config.ini", "JunkFileType", x(i)) = "True" Then
+                    If INIRead(Application.StartupPath + "\Config.ini", "JunkFileType", strKeys(i)) = "True" Then
                         ' Only the text before the first colon is stored, lowercased. For example,
                         ' a key "a:B" adds "a".
-                        objOptionsParameter.Filter.Add(x(i).Split(":"c)(0).ToLower)
+                        objOptionsParameter.Filter.Add(strKeys(i).Split(":"c)(0).ToLower)
                     End If
                 Catch ex As Exception
                 End Try
             Next
 
-            tmp = INIRead(Application.StartupPath + "\Config.ini", "JunkSkipFolder")
-            x = tmp.Split(Chr(0))
-            For i As Short = 0 To x.Length - 2
+            strKeys = INIRead(Application.StartupPath + "\Config.ini", "JunkSkipFolder").Split(Chr(0))
+            For i As Short = 0 To strKeys.Length - 2
                 Try
-                    objOptionsParameter.SkipFolders.Add(x(i).ToLower)
+                    objOptionsParameter.SkipFolders.Add(strKeys(i).ToLower)
                 Catch ex As Exception
                 End Try
             Next
@@ -93,9 +91,9 @@ Public Class frmProFiles
         ObjMyClsScanDirAndFile = New ScanDirAndFile.MyClsScanDirAndFile(objFrmMain.livScanFile, lblTip, objFrmMain.ilListView, lblJunkCounts)
 
         ' A failure on one drive or folder is swallowed, so the remaining ones are still scanned.
-        For Each tmp As String In objOptionsParameter.SelectedDrivesOrFolder
+        For Each strDriveOrFolder As String In objOptionsParameter.SelectedDrivesOrFolder
             Try
-                ObjMyClsScanDirAndFile.StartScanFileorFolder(tmp)
+                ObjMyClsScanDirAndFile.StartScanFileorFolder(strDriveOrFolder)
             Catch ex As Exception
             End Try
         Next
@@ -195,18 +193,17 @@ Public Class frmProFiles
 
     Protected Function CalResultShow() As String
 
-        Dim intTotal As Double
+        Dim dblTotal As Double
         For i As Integer = 0 To objFrmMain.livScanFile.Items.Count - 1
             Try
-                intTotal += CDbl(objFrmMain.livScanFile.Items(i).SubItems.Item(1).Text)
+                dblTotal += CDbl(objFrmMain.livScanFile.Items(i).SubItems.Item(1).Text)
             Catch ex As Exception
             End Try
         Next
 
         ' Column 1 is summed as bytes and shown in KB. For example, 1536000 bytes shows as
         ' "1,500.00".
-        Dim str As String = Format(CDbl(intTotal / 1024), "###,###,##0.00")
-        CalResultShow = CStr(objFrmMain.livScanFile.Items.Count) + " junk files found, you will save " + str + "KB disk space!"
+        CalResultShow = CStr(objFrmMain.livScanFile.Items.Count) + " junk files found, you will save " + Format(dblTotal / 1024, "###,###,##0.00") + "KB disk space!"
     End Function
 
 End Class
