@@ -386,7 +386,7 @@ Module ScanDirAndFile
         ''' </summary>
         Private Sub ScanProgramItems()
             Try
-                Dim strStartMenu As String = System.Environment.GetFolderPath(Environment.SpecialFolder.Programs).ToString
+                Dim strStartMenu As String = System.Environment.GetFolderPath(Environment.SpecialFolder.Programs)
                 Dim strSubItemList() As String = System.IO.Directory.GetDirectories(strStartMenu)
                 Dim strProgramDirectory As String
                 getInvalidPrograms(strSubItemList)
@@ -444,7 +444,7 @@ Module ScanDirAndFile
         ''' </summary>
         Dim blnISNullProgramFiles As Boolean = True
         Private Sub StartScanProgramFile()
-            Dim strProgramFileFolder As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToString
+            Dim strProgramFileFolder As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
             Try
                 Dim strSubitemList() As String = System.IO.Directory.GetDirectories(strProgramFileFolder)
                 Dim strProgramDirectory As String

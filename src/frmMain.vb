@@ -323,7 +323,7 @@ Public Class frmMain
                     End Try
                     chItem.Remove()
 
-                    Me.DotNetBarManager1.Bars.Item("statusBar1").Items.Item("LIStatus").Text = CStr(iCounts) & " files deleted."
+                    Me.DotNetBarManager1.Bars.Item("statusBar1").Items.Item("LIStatus").Text = iCounts & " files deleted."
                     i = i + 1
                     System.Windows.Forms.Application.DoEvents()
                 Next
@@ -363,7 +363,7 @@ Public Class frmMain
                     End Try
                     chItem.Remove()
 
-                    Me.DotNetBarManager1.Bars.Item("statusBar1").Items.Item("LIStatus").Text = CStr(iCounts) & " files deleted."
+                    Me.DotNetBarManager1.Bars.Item("statusBar1").Items.Item("LIStatus").Text = iCounts & " files deleted."
                     i = i + 1
                     System.Windows.Forms.Application.DoEvents()
                 Next
@@ -401,7 +401,7 @@ Public Class frmMain
 
                     System.Windows.Forms.Application.DoEvents()
 
-                    Me.DotNetBarManager1.Bars.Item("statusBar1").Items.Item("LIStatus").Text = CStr(iCounts) & " files deleted."
+                    Me.DotNetBarManager1.Bars.Item("statusBar1").Items.Item("LIStatus").Text = iCounts & " files deleted."
                     i = i + 1
                 Next
             Else
